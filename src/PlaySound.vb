@@ -1,0 +1,14 @@
+''' <summary>
+''' Plays the alarm sound of FormMain.
+''' </summary>
+Public Class PlaySound
+
+    ''' <summary>
+    ''' Plays the .wav file once, without waiting for it to end.
+    ''' </summary>
+    Public Sub a(ByVal soundFile As String)
+        Dim player As New System.Media.SoundPlayer(soundFile)
+        player.Play()
+    End Sub
+
+End Class
