@@ -21,6 +21,6 @@ Public Class FormFirsSelectLanguage
     Private Sub btnLanguageOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLanguageOk.Click
         ' Covers an untouched first entry.
         LanguageSwitch.WriteDefaultLanguage(Me.cboLanguageList.SelectedValue)
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class
