@@ -493,12 +493,14 @@ Partial Public Class FormMain
 
                         Dim tempAlarm As Boolean
 
-                        ' Compared against the reading before timerReadRefresh applies unit
-                        ' conversion and calibration.
-                        If k.TEMP > CDbl(k.UpperLimit) Then
+                        ' Compared in the unit and with the calibration that timerReadRefresh
+                        ' shows, as the limits are.
+                        Dim shownTemp As Double = k.TEMP + k.ClibrationTEMP
+                        If Unit_COrF = False Then shownTemp = TempCtoF(k.TEMP) + k.ClibrationTEMP
+                        If shownTemp > CDbl(k.UpperLimit) Then
                             tempAlarm = True
                         End If
-                        If k.TEMP < CDbl(k.LowerLimit) Then
+                        If shownTemp < CDbl(k.LowerLimit) Then
                             tempAlarm = True
                         End If
                         ' In the alarm-only view, a sensor back within its limits loses its row.
