@@ -172,16 +172,16 @@ Err_Trap:
             rowNum = CInt(txtNO.Text)
             dev = arrDevice.Item(rowNum)
 
+            If (Val(txtUpper.Text) < Val(txtLower.Text)) Then
+                MessageBox.Show(indexHtValue(htShowText, "LimitError"))
+                Return
+            End If
+
             ' Periodic reads are paused while the scratchpad is rewritten. isColoseTime records
             ' that this handler paused them, so only this handler turns them back on.
             If (TimerReadTemperatrue.Enabled) Then
                 TimerReadTemperatrue.Enabled = vbFalse
                 isColoseTime = vbTrue
-            End If
-
-            If (Val(txtUpper.Text) < Val(txtLower.Text)) Then
-                MessageBox.Show(indexHtValue(htShowText, "LimitError"))
-                Return
             End If
 
             If (adapter.isPresent(dev.DeviceAddress)) Then
@@ -681,12 +681,12 @@ findAddressSuc:
         Dim nickNamePare As DictionaryEntry
         Dim tmpStr() As String = New String(3) {}
         Dim recv As String = My.Settings.nickNameList
-        ' Entries are separated by a carriage return only, which matches what is written below.
-        ' The last element after the trailing separator is empty, so the loop stops one short of
-        ' it. A stored line without "+" fails on tmpStr(1), and a repeated address fails on
+        ' Entries are written with a trailing carriage return below; the settings file gives it
+        ' back as a line feed, so both separate. The last element after the trailing separator is
+        ' empty, so the loop stops one short of it. A stored line without "+" fails on tmpStr(1), and a repeated address fails on
         ' Hashtable.Add.
-        For m = 0 To recv.Split(vbCrLf).GetUpperBound(0) - 1
-            Dim nickname As String = recv.Split(vbCrLf)(m)
+        For m = 0 To recv.Split(vbCrLf.ToCharArray()).GetUpperBound(0) - 1
+            Dim nickname As String = recv.Split(vbCrLf.ToCharArray())(m)
             tmpStr = nickname.Split("+")
             hsDevice.Add(tmpStr(0), tmpStr(1))
         Next
@@ -733,8 +733,8 @@ findAddressSuc:
         Dim nickNamePare As DictionaryEntry
         Dim tmpStr() As String = New String(3) {}
         Dim recv As String = My.Settings.CalibrationList
-        For m = 0 To recv.Split(vbCrLf).GetUpperBound(0) - 1
-            Dim nickname As String = recv.Split(vbCrLf)(m)
+        For m = 0 To recv.Split(vbCrLf.ToCharArray()).GetUpperBound(0) - 1
+            Dim nickname As String = recv.Split(vbCrLf.ToCharArray())(m)
             tmpStr = nickname.Split("+")
             hsDevice.Add(tmpStr(0), tmpStr(1))
         Next
@@ -771,8 +771,8 @@ findAddressSuc:
         Dim nickNamePare As DictionaryEntry
         Dim tmpStr() As String = New String(3) {}
         Dim recv As String = My.Settings.nickNameList
-        For m = 0 To recv.Split(vbCrLf).GetUpperBound(0) - 1
-            Dim nickname As String = recv.Split(vbCrLf)(m)
+        For m = 0 To recv.Split(vbCrLf.ToCharArray()).GetUpperBound(0) - 1
+            Dim nickname As String = recv.Split(vbCrLf.ToCharArray())(m)
             tmpStr = nickname.Split("+")
             hsDevice.Add(tmpStr(0), tmpStr(1))
         Next
@@ -792,8 +792,8 @@ findAddressSuc:
         Dim nickNamePare As DictionaryEntry
         Dim tmpStr() As String = New String(3) {}
         Dim recv As String = My.Settings.CalibrationList
-        For m = 0 To recv.Split(vbCrLf).GetUpperBound(0) - 1
-            Dim nickname As String = recv.Split(vbCrLf)(m)
+        For m = 0 To recv.Split(vbCrLf.ToCharArray()).GetUpperBound(0) - 1
+            Dim nickname As String = recv.Split(vbCrLf.ToCharArray())(m)
             tmpStr = nickname.Split("+")
             hsDevice.Add(tmpStr(0), tmpStr(1))
         Next
