@@ -264,12 +264,6 @@ abc:
         If Not My.Computer.FileSystem.DirectoryExists(saveDirectroy) Then
             My.Computer.FileSystem.CreateDirectory(saveDirectroy)
         End If
-        ' A missing file gets a header, and the row number restarts at 1.
-        If Not File.Exists(dataFileName) Then
-            ListNo = 1
-            My.Computer.FileSystem.WriteAllText(dataFileName, "NO ,Address,Time ,TEMP,NickName" & vbCrLf, True)
-        End If
-
         ' ListNo counts calls, not lines: every device written in one call shares the same number.
         ' Val of empty or non-numeric text is 0, so then every call moves to a new file name.
         If ListNo > Val(cboPerItemsNum.Text) Then
@@ -277,6 +271,12 @@ abc:
             dataFileName = saveDirectroy & "\" & "TEMPer1W_" & Now.Year & "Y" & Now.Month & "M" & Now.Day & "D" & Now.Hour & "h" & Now.Minute & "m" & Now.Second & "s"
             dataFileName &= ".csv"
         End If
+        ' A missing file gets a header, and the row number restarts at 1.
+        If Not File.Exists(dataFileName) Then
+            ListNo = 1
+            My.Computer.FileSystem.WriteAllText(dataFileName, "NO ,Address,Time ,TEMP,NickName" & vbCrLf, True)
+        End If
+
         ''''拼成要输出的字符
         Dim i As Integer
         For i = 0 To arrDevice.Count - 1
