@@ -100,7 +100,7 @@ End Class
 
 Public Class ChartSeries
     Private ReadOnly chart As AxTChart
-    Friend ReadOnly Points As New List(Of PointF)
+    Public ReadOnly Points As New List(Of PointF)
 
     Friend Sub New(ByVal owner As AxTChart)
         chart = owner

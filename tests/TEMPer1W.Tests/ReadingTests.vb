@@ -1,0 +1,128 @@
+Imports System.Drawing
+
+Public Class ReadingTests
+
+    <Fact>
+    Public Sub EachTickReadsTheNextSensorIntoItsRow()
+        If RanApart(Me) Then Return
+        NewWorld(A & " 20 30 10", B & " 19 52 0")
+        Settings.CalibrationList = A & "+0.5" & vbCr
+        Using form As FormMain = OpenMain()
+            ReadTicks(form)
+            Assert.Equal({"20.50", "20.50", "20.50", "20.50"}, Row(form, 0).Skip(2).Take(4))
+            Assert.Equal(Color.Green, form.lvwMain.Items(0).BackColor)
+            Assert.Equal("-", Row(form, 1)(2))
+            WriteBus("COM1", A & " 22 30 10", B & " 19 52 0")
+            ReadTicks(form, 2)
+            Assert.Equal("19.00", Row(form, 1)(2))
+            Assert.Equal({"22.50", "22.50", "20.50", "21.50"}, Row(form, 0).Skip(2).Take(4))
+            WriteBus("COM1", A & " 35 30 10", B & " 19 52 0")
+            ReadTicks(form, 2)
+            Assert.Equal("35.50", Row(form, 0)(2))
+            Assert.Equal(Color.Red, form.lvwMain.Items(0).BackColor)
+            ' A sensor gone from the bus
+            WriteBus("COM1", B & " 19 52 0")
+            ReadTicks(form, 2)
+            Assert.Equal("-", Row(form, 0)(2))
+            Assert.Equal(Color.Red, form.lvwMain.Items(0).BackColor)
+
+            form.rabStopRead.Checked = True
+            Assert.False(form.TimerReadTemperatrue.Enabled Or form.timSaveFileAndAlarm.Enabled)
+            form.rabRead.Checked = True
+            Assert.True(form.TimerReadTemperatrue.Enabled And form.timSaveFileAndAlarm.Enabled)
+            form.nudInterval.Value = 5
+            Assert.Equal(5000, form.TimerReadTemperatrue.Interval)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReadingOnALimitIsInsideAndCalibrationCounts()
+        If RanApart(Me) Then Return
+        NewWorld(A & " 30 30 10", B & " 29.5 30 10")
+        Settings.CalibrationList = B & "+1" & vbCr
+        Using form As FormMain = OpenMain()
+            ReadTicks(form)
+            Assert.Equal(Color.Green, form.lvwMain.Items(0).BackColor)
+            ReadTicks(form)
+            Assert.Equal(Color.Red, form.lvwMain.Items(1).BackColor)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AlarmingViewListsOnlySensorsOutsideTheirLimits()
+        If RanApart(Me) Then Return
+        NewWorld(A & " 20 30 10", B & " 40 30 10", C & " 25 30 10")
+        Using form As FormMain = OpenMain()
+            form.rabAlarming.Checked = True
+            ReadTicks(form, 3)
+            Assert.Equal({"0000021BA412"}, Addresses(form))
+            Assert.Equal("1", Row(form, 0)(0))
+            WriteBus("COM1", A & " 5 30 10", B & " 40 30 10", C & " 25 30 10")
+            ReadTicks(form, 3)
+            Assert.Equal({"0000021B8C7E", "0000021BA412"}, Addresses(form))
+            WriteBus("COM1", A & " 20 30 10", B & " 20 30 10", C & " 25 30 10", "9E0000021BFF0128 99 30 10")
+            ReadTicks(form, 3)
+            Assert.Empty(Addresses(form))
+            ' Refresh re-reads the bus: the new sensor is read, and listed as it is alarming.
+            form.btnRefresh.PerformClick()
+            ReadTicks(form, 4)
+            Assert.Equal({"0000021BFF01"}, Addresses(form))
+            Assert.Equal("3", Row(form, 0)(0))
+
+            form.rabNormal.Checked = True
+            Assert.Equal(4, form.lvwMain.Items.Count)
+            WriteBus("COM1", A & " 20 30 10", C & " 25 30 10")
+            form.btnRefresh.PerformClick()
+            Assert.Equal({"0000021B8C7E", "0000021BD9F3"}, Addresses(form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AlarmingViewComparesInTheUnitShown()
+        If RanApart(Me) Then Return
+        NewWorld(A & " 20 30 10", B & " 40 30 10")
+        Settings.UnitCOrF = False
+        Using form As FormMain = OpenMain()
+            form.rabAlarming.Checked = True
+            ReadTicks(form, 2)
+            Assert.Equal({"0000021BA412"}, Addresses(form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FahrenheitConvertsReadingsAndLimitsAndIsKept()
+        If RanApart(Me) Then Return
+        NewWorld(A & " 20 30 10")
+        Using form As FormMain = OpenMain()
+            ReadTicks(form)
+            form.rabUnitF.Checked = True
+            Assert.Equal({"68.00", "68.00", "68.00", "68.00", "0", "86", "50"}, Row(form, 0).Skip(2).Take(7))
+            Assert.False(Settings.UnitCOrF)
+            ReadTicks(form)
+            Assert.Equal("68.00", Row(form, 0)(2))
+            form.rabUnitC.Checked = True
+            Assert.Equal("20.00", Row(form, 0)(2))
+            Assert.Equal(30, Val(Row(form, 0)(7)), 6)
+            form.rabUnitF.Checked = True
+        End Using
+        Using form As FormMain = OpenMain()
+            Assert.True(form.rabUnitF.Checked)
+            Assert.Equal({"86", "50"}, Row(form, 0).Skip(7).Take(2))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LanguageBoxSwitchesTextsAndIsSaved()
+        If RanApart(Me) Then Return
+        NewWorld(A & " 20 30 10")
+        Using form As FormMain = OpenMain()
+            Assert.Equal("Reading", form.rabRead.Text)
+            form.cboLanguage.SelectedValue = "Chinese"
+            Assert.Equal("读取", form.rabRead.Text)
+            Assert.Equal("温度", form.lvwMain.Columns(2).Text)
+            Assert.Equal("0000021B8C7E", Row(form, 0)(1))
+            Assert.Contains("<DefaultLanguage>Chinese</DefaultLanguage>", File.ReadAllText("languageConfig/LanguageDefine.xml"))
+        End Using
+    End Sub
+
+End Class
