@@ -683,8 +683,8 @@ findAddressSuc:
         Dim recv As String = My.Settings.nickNameList
         ' Entries are written with a trailing carriage return below; the settings file gives it
         ' back as a line feed, so both separate. The last element after the trailing separator is
-        ' empty, so the loop stops one short of it. A stored line without "+" fails on tmpStr(1), and a repeated address fails on
-        ' Hashtable.Add.
+        ' empty, so the loop stops one short of it. A stored line without "+" fails on tmpStr(1),
+        ' and a repeated address fails on Hashtable.Add.
         For m = 0 To recv.Split(vbCrLf.ToCharArray()).GetUpperBound(0) - 1
             Dim nickname As String = recv.Split(vbCrLf.ToCharArray())(m)
             tmpStr = nickname.Split("+")
