@@ -57,7 +57,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("COM1")>  _
         Public Property Adapter_Port() As String
             Get
                 Return CType(Me("Adapter_Port"),String)

@@ -78,7 +78,6 @@ Friend Module Harness
         WriteBus("COM1", sensors)
         Said.Clear()
         Settings.firstRunProgramer = False
-        Settings.Adapter_Port = "COM1"
         Settings.RecordDirectroy = Path.Combine(WorkDir, "records")
     End Sub
 
