@@ -31,17 +31,12 @@ Friend Class SmtpListener
                         Dim words As String() = line.Split(" "c)
                         Select Case words(0).ToUpperInvariant()
                             Case "EHLO", "HELO"
-                                writer.WriteLine("250-localhost" & vbCrLf & "250 AUTH LOGIN PLAIN")
+                                writer.WriteLine("250-localhost" & vbCrLf & "250 AUTH LOGIN")
                             Case "AUTH"
-                                If words(1).ToUpperInvariant() = "PLAIN" Then
-                                    If words.Length < 3 Then writer.WriteLine("334 ") : words = {"", "", reader.ReadLine()}
-                                    Logins.Add(Decode(words(2)).TrimStart(ChrW(0)).Replace(ChrW(0), ":"))
-                                Else
-                                    writer.WriteLine("334 VXNlcm5hbWU6")
-                                    Dim user As String = Decode(reader.ReadLine())
-                                    writer.WriteLine("334 UGFzc3dvcmQ6")
-                                    Logins.Add(user & ":" & Decode(reader.ReadLine()))
-                                End If
+                                writer.WriteLine("334 VXNlcm5hbWU6")
+                                Dim user As String = Decode(reader.ReadLine())
+                                writer.WriteLine("334 UGFzc3dvcmQ6")
+                                Logins.Add(user & ":" & Decode(reader.ReadLine()))
                                 writer.WriteLine("235 ok")
                             Case "DATA"
                                 writer.WriteLine("354 go on")
