@@ -316,7 +316,7 @@ abc:
             If .FileName <> "" Then
                 ' The path is stored relative to the startup folder because AlarmWavAndExeFile
                 ' prefixes Application.StartupPath when playing.
-                txtAWaveFile.Text = .FileName.Replace(Application.StartupPath & "\", "")
+                txtAWaveFile.Text = .FileName.Replace(Application.StartupPath & IO.Path.DirectorySeparatorChar, "")
                 My.Settings.AWaveFile = txtAWaveFile.Text
                 My.Settings.Save()
             End If

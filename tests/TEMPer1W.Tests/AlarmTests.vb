@@ -21,7 +21,17 @@ Public Class AlarmTests
                 form.chbAlarmExecuteApp.Checked = True
                 Assert.True(form.gboxAlarmSound.Enabled And form.gboxAlamExeFile.Enabled)
                 Assert.True(Settings.AlarmSound And Settings.AlarmExecureFile)
-                form.txtAWaveFile.Text = wave
+                ' Browse: the .wav file is picked in the dialog and kept relative to the program folder.
+                form.TabControl1.SelectedTab = form.tabAlarm
+                Answering(Sub() form.btnAWaveFileBrowse.PerformClick(),
+                          Function(dialog)
+                              Dim controls As List(Of Control) = AllControls(dialog)
+                              controls.OfType(Of ComboBox)().First(Function(box) box.Text = "").Text = Path.Combine(Application.StartupPath, wave)
+                              controls.OfType(Of Button)().First(Function(button) button.Text = "Open").PerformClick()
+                              Return True
+                          End Function)
+                Assert.Equal(wave, form.txtAWaveFile.Text)
+                Assert.Equal(wave, Settings.AWaveFile)
                 form.txtAExeFile.Text = program
                 ReadTicks(form)
                 SaveTicks(form)
@@ -44,6 +54,15 @@ Public Class AlarmTests
             File.Delete(Path.Combine(Application.StartupPath, wave))
         End Try
     End Sub
+
+    Private Function AllControls(ByVal parent As Control) As List(Of Control)
+        Dim found As New List(Of Control)
+        For Each child As Control In parent.Controls
+            found.Add(child)
+            found.AddRange(AllControls(child))
+        Next
+        Return found
+    End Function
 
     ''' <summary>Three seconds of a tone, as a .wav file: long enough that ALSA writes it out while playing.</summary>
     Private Function Beep() As Byte()

@@ -35,9 +35,10 @@ Friend Module Harness
         start.EnvironmentVariables("HOME") = home
         Using child As Process = Process.Start(start)
             Dim errors As Threading.Tasks.Task(Of String) = child.StandardError.ReadToEndAsync()
-            Dim output As String = child.StandardOutput.ReadToEnd()
-            Assert.True(child.WaitForExit(120000), name & " did not end")
-            Assert.True(child.ExitCode = 0, output & errors.Result)
+            Dim output As Threading.Tasks.Task(Of String) = child.StandardOutput.ReadToEndAsync()
+            If Not child.WaitForExit(120000) Then child.Kill()
+            child.WaitForExit()
+            Assert.True(child.ExitCode = 0, name & " failed or did not end: " & output.Result & errors.Result)
         End Using
         If Directory.Exists(home) Then Directory.Delete(home, True)
         Return True
