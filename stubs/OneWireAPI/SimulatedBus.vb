@@ -17,8 +17,9 @@ Friend Module SimulatedBus
 
     Function Ports() As List(Of String)
         Dim names As New List(Of String)
-        If Directory.Exists(Folder()) Then
-            For Each portFile As String In Directory.GetFiles(Folder(), "*.txt")
+        Dim busFolder As String = Folder()
+        If Directory.Exists(busFolder) Then
+            For Each portFile As String In Directory.GetFiles(busFolder, "*.txt")
                 names.Add(Path.GetFileNameWithoutExtension(portFile))
             Next
         End If

@@ -49,13 +49,12 @@ Public Class AxTChart
     End Sub
 
     ''' <summary>
-    ''' Adds a series like that one, with no points, and returns its index.
+    ''' Adds a series like that one, with no points.
     ''' </summary>
-    Public Function CloneSeries(ByVal index As Integer) As Integer
+    Public Sub CloneSeries(ByVal index As Integer)
         seriesList.Add(New ChartSeries(Me) With {.Title = seriesList(index).Title, .Color = seriesList(index).Color})
         Invalidate()
-        Return seriesList.Count - 1
-    End Function
+    End Sub
 
     Public Sub BeginInit() Implements ISupportInitialize.BeginInit
     End Sub
