@@ -28,6 +28,7 @@ Partial Class FormFirsSelectLanguage
         '
         'cboLanguageList
         '
+        Me.cboLanguageList.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboLanguageList.FormattingEnabled = True
         Me.cboLanguageList.Location = New System.Drawing.Point(30, 29)
         Me.cboLanguageList.Name = "cboLanguageList"

@@ -12,6 +12,9 @@ Public Class StartTests
                                               Dim language As FormFirsSelectLanguage = TryCast(dialog, FormFirsSelectLanguage)
                                               If language Is Nothing Then Return False
                                               language.cboLanguageList.SelectedValue = "Chinese"
+                                              ' Enter in the box, as a user confirms the language shown
+                                              language.cboLanguageList.Focus()
+                                              SendKeys.SendWait("{ENTER}")
                                               language.btnLanguageOk.PerformClick()
                                               Return True
                                           End Function)
