@@ -546,10 +546,14 @@ Partial Public Class FormMain
                         timerReadRefresh(k)
                     End If
                 Catch ex As Exception
-                    ' Marks the row at the same index as the device in arrDevice. In the normal
-                    ' view, rows were added in that order at load.
-                    lvwMain.Items(turnNO).BackColor = Color.Red
-                    lvwMain.Items(turnNO).SubItems(2).Text = "-"                     'Show the error temp
+                    ' Marks the row of the device, found by its address as above. In the
+                    ' alarm-only view it may have none, and then no row is marked.
+                    For Each lvwItm As ListViewItem In lvwMain.Items
+                        If lvwItm.SubItems(1).Text = k.DeviceAddress.Substring(2, 12) Then
+                            lvwItm.BackColor = Color.Red
+                            lvwItm.SubItems(2).Text = "-"                     'Show the error temp
+                        End If
+                    Next
                 End Try
 
                 turnNO += 1

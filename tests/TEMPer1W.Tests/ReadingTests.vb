@@ -60,6 +60,12 @@ Public Class ReadingTests
             WriteBus("COM1", A & " 5 30 10", B & " 40 30 10", C & " 25 30 10")
             ReadTicks(form, 3)
             Assert.Equal({"0000021B8C7E", "0000021BA412"}, Addresses(form))
+            ' C stops answering: it has no row to mark, and reading goes on with the next sensor.
+            WriteBus("COM1", A & " 5 30 10", B & " 40 30 10")
+            ReadTicks(form, 3)
+            WriteBus("COM1", A & " 6 30 10", B & " 40 30 10")
+            ReadTicks(form)
+            Assert.Equal({"06.00", "40.00"}, {Row(form, 0)(2), Row(form, 1)(2)})
             WriteBus("COM1", A & " 20 30 10", B & " 20 30 10", C & " 25 30 10", "9E0000021BFF0128 99 30 10")
             ReadTicks(form, 3)
             Assert.Empty(Addresses(form))
