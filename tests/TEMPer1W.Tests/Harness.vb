@@ -79,7 +79,6 @@ Friend Module Harness
         WriteBus("COM1", sensors)
         Said.Clear()
         Settings.firstRunProgramer = False
-        Settings.RecordDirectroy = Path.Combine(WorkDir, "records")
     End Sub
 
     Sub WriteBus(ByVal port As String, ParamArray sensors() As String)

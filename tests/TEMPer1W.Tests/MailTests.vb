@@ -14,6 +14,7 @@ Public Class MailTests
     Public Sub MailGoesOutEverySendIntervalWithTheRowsOrTheAlarmingSensors()
         If RanApart(Me) Then Return
         NewWorld(A & " 20 30 10", B & " 40 30 10")
+        Settings.RecordDirectroy = Path.Combine(WorkDir, "records")
         Using form As FormMain = OpenMain(), server As New SmtpListener()
             FillMailBoxes(form)
             ReadTicks(form, 2)
@@ -40,6 +41,7 @@ Public Class MailTests
     Public Sub EmptyBoxesAreMarkedAndAFailedSendIsShown()
         If RanApart(Me) Then Return
         NewWorld(A & " 20 30 10")
+        Settings.RecordDirectroy = Path.Combine(WorkDir, "records")
         Using form As FormMain = OpenMain()
             ReadTicks(form)
             For Each box As TextBox In {form.txtMailSMTP, form.txtMailUsername, form.txtMailEmail}
@@ -63,6 +65,7 @@ Public Class MailTests
     Public Sub SaveKeepsMailSettingsAndTheDemoAccountStopsAfterTwentySends()
         If RanApart(Me) Then Return
         NewWorld(A & " 40 30 10")
+        Settings.RecordDirectroy = Path.Combine(WorkDir, "records")
         Using form As FormMain = OpenMain(), server As New SmtpListener()
             FillMailBoxes(form)
             form.rabOverLimiteSending.Checked = True

@@ -7,7 +7,20 @@ Public Class RecordTests
         If RanApart(Me) Then Return
         NewWorld(A & " 20 30 10", B & " 19 52 0")
         Settings.nickNameList = A & "+Kitchen" & vbCr
+        Dim records As String = Directory.CreateDirectory(Path.Combine(WorkDir, "records")).FullName
         Using form As FormMain = OpenMain()
+            ' Browse: the record folder is picked in the dialog, under the home folder.
+            form.TabControl1.SelectedTab = form.tabSetting
+            Answering(Sub() form.btnRecorBrowse.PerformClick(),
+                      Function(dialog)
+                          Dim tree As TreeView = dialog.Controls.OfType(Of TreeView)().Single()
+                          Dim home As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(node) node.Text = "Personal")
+                          home.Expand()
+                          tree.SelectedNode = home.Nodes.Cast(Of TreeNode)().First(Function(node) node.Text = "records")
+                          dialog.Controls.OfType(Of Button)().First(Function(button) button.Text = "OK").PerformClick()
+                          Return True
+                      End Function)
+            Assert.Equal(records, form.txtSaveDirectory.Text)
             ReadTicks(form, 2)
             form.numRecordInterval.Value = 1
             Assert.Equal(1, Settings.RecordInterval)
@@ -37,6 +50,9 @@ Public Class RecordTests
                 Assert.Equal(CInt(kept), Settings.saveFileItems)
             Next
         End Using
+        ' The next start records into the folder picked.
+        Settings.Reload()
+        Assert.Equal(records, Settings.RecordDirectroy)
     End Sub
 
     Private Function WithoutTime(ByVal line As String) As String

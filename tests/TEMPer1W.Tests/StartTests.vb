@@ -28,8 +28,11 @@ Public Class StartTests
             Assert.Equal({"1", "0000021BA412", "-", "-", "-", "-", "0", "52", "0", ""}, Row(form, 1))
             Assert.Equal(B & " 19.25 52 0", ReadBus()(1))
             Assert.Equal("{DS9097U_DS9480}", Settings.Adapter_Name)
-            Assert.Equal("COM1", Settings.Adapter_Port)
         End Using
+        ' The next start opens the same port and records into the default folder.
+        Settings.Reload()
+        Assert.Equal("COM1", Settings.Adapter_Port)
+        Assert.Equal("/tmp/TEMPer1W", Settings.RecordDirectroy)
     End Sub
 
     <Fact>
@@ -55,10 +58,12 @@ Public Class StartTests
                                           End Function)
             Assert.Equal({"Please Select Port", "COM1", "COM3"}, offered)
             Assert.True(keptOpen)
-            Assert.Equal("COM3", Settings.Adapter_Port)
             Assert.Equal({"0000021BA412"}, Addresses(form))
             Assert.Empty(Said)
         End Using
+        ' The next start opens the chosen port.
+        Settings.Reload()
+        Assert.Equal("COM3", Settings.Adapter_Port)
         ' Closed without a port, the second open fails too: DeviceError, and the window opens.
         Settings.Adapter_Port = "COM9"
         Using form As FormMain = OpenMain()
