@@ -457,6 +457,13 @@ abc:
 
     End Sub
 
+    ' The list is laid out again when its tab is shown, so columns and rows changed while it was
+    ' hidden (unit, language, a new alarming row) are drawn under their title row.
+    Private Sub lvwMain_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwMain.VisibleChanged
+        lvwMain.BeginUpdate()
+        lvwMain.EndUpdate()
+    End Sub
+
     '///////再次刷新ListView
     Private Sub fistRefreshLvwAll(ByVal dev As CDvice)
 
