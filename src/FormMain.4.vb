@@ -187,10 +187,10 @@ Err_Trap:
             If (adapter.isPresent(dev.DeviceAddress)) Then
                 owd_18B20 = CType(adapter.getDeviceContainer(dev.DeviceAddress), com.dalsemi.onewire.container.OneWireContainer28)
                 ' Both alarm limits are applied to the same state buffer and written back to the
-                ' sensor in one call.
+                ' sensor in one call, in °C as the sensor holds them.
                 state = owd_18B20.readDevice()
-                owd_18B20.setTemperatureAlarm(1, Val(txtUpper.Text), state)
-                owd_18B20.setTemperatureAlarm(0, Val(txtLower.Text), state)
+                owd_18B20.setTemperatureAlarm(1, If(Unit_COrF, Val(txtUpper.Text), TempFtoC(Val(txtUpper.Text))), state)
+                owd_18B20.setTemperatureAlarm(0, If(Unit_COrF, Val(txtLower.Text), TempFtoC(Val(txtLower.Text))), state)
                 owd_18B20.writeDevice(state)
 
                 dev.ClibrationTEMP = txtCalibration.Text

@@ -114,6 +114,12 @@ Public Class ReadingTests
         Using form As FormMain = OpenMain()
             Assert.True(form.rabUnitF.Checked)
             Assert.Equal({"86", "50"}, Row(form, 0).Skip(7).Take(2))
+            ' Limits typed in °F go to the sensor in °C.
+            form.lvwMain.Items(0).Selected = True
+            form.txtUpper.Text = "104"
+            Answering(Sub() form.btnUpdateOK.PerformClick())
+            Assert.Equal(A & " 20 40 10", ReadBus()(0))
+            Assert.Equal({"104", "50"}, Row(form, 0).Skip(7).Take(2))
         End Using
     End Sub
 
