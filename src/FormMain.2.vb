@@ -113,7 +113,7 @@ Partial Public Class FormMain
 
             If isColoseTime = True Then
                 TimerReadTemperatrue.Enabled = True
-                isColoseTime = True
+                isColoseTime = False
             End If
         End If
 

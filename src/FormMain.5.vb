@@ -109,7 +109,7 @@ Partial Public Class FormMain
                 ' The timer is turned back on only when isColoseTime is set.
                 If isColoseTime Then
                     TimerReadTemperatrue.Enabled = True
-                    isColoseTime = True
+                    isColoseTime = False
                 End If
             End If
         End If

@@ -32,6 +32,15 @@ Public Class ReadingTests
             Assert.True(form.TimerReadTemperatrue.Enabled And form.timSaveFileAndAlarm.Enabled)
             form.nudInterval.Value = 5
             Assert.Equal(5000, form.TimerReadTemperatrue.Interval)
+            ' A refresh while reading does not make a later refresh restart a stopped reading.
+            For Each view As RadioButton In {form.rabNormal, form.rabAlarming}
+                view.Checked = True
+                form.rabRead.Checked = True
+                form.btnRefresh.PerformClick()
+                form.rabStopRead.Checked = True
+                form.btnRefresh.PerformClick()
+                Assert.False(form.TimerReadTemperatrue.Enabled)
+            Next
         End Using
     End Sub
 
