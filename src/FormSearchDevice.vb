@@ -18,10 +18,11 @@ Public Class FormSearchDevice
 
     '显示进度和消息
     Public Sub showProgress(ByVal msg As String, ByVal progress As Double)
-        ' At 100 or more the bar is clamped and the label is left unchanged. Convert.ToInt32
-        ' rounds half to even (42.5 gives 42), and a negative value throws.
+        ' At 100 or more the bar and the label are clamped to 100. Convert.ToInt32 rounds half to
+        ' even (42.5 gives 42), and a negative value throws.
         If progress >= 100 Then
             progressbarMain.Value = 100
+            labProgress.Text = Format(100, "0.0") & "%"
         Else
             progressbarMain.Value = Convert.ToInt32(progress)
             labProgress.Text = Format(progress, "0.0") & "%"

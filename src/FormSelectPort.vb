@@ -11,7 +11,7 @@ Public Class FormSelectPort
         Dim PortName As String
         PortNames = System.IO.Ports.SerialPort.GetPortNames.Length()
 
-        For PortNames = 0 To PortNames
+        For PortNames = 0 To PortNames - 1
             Try
                 PortName = System.IO.Ports.SerialPort.GetPortNames(PortNames).ToString()
                 cboPort.Items.Add(PortName)
@@ -38,7 +38,9 @@ Public Class FormSelectPort
             adapterList = com.dalsemi.onewire.OneWireAccessProvider.enumerateAllAdapters()
 
         Catch ex As System.Exception
-
+            ' Without the adapter list only the placeholder is offered.
+            MessageBox.Show(FormMain.indexHtValueText("DeviceError"))
+            Return
         End Try
         While adapterList.hasMoreElements
             Dim tmpAdapterList As Object = adapterList.nextElement
@@ -65,7 +67,7 @@ Public Class FormSelectPort
             End If
         Next
         If My.Settings.Adapter_Port <> "" Then
-            cboPort.SelectedText = My.Settings.Adapter_Port
+            cboPort.Text = My.Settings.Adapter_Port
         End If
 
     End Sub
