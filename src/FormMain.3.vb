@@ -10,11 +10,12 @@ Partial Public Class FormMain
 
 
     ''' <summary>
-    ''' The sound path is relative to the startup folder, while the program path is used as entered.
+    ''' The sound path is relative to the startup folder unless it is absolute, while the program
+    ''' path is used as entered.
     ''' </summary>
     Public Sub AlarmWavAndExeFile()
         If chbAlarmSound.Checked = True Then
-            Me.PlaySound(Application.StartupPath & "\" & txtAWaveFile.Text)
+            Me.PlaySound(IO.Path.Combine(Application.StartupPath, txtAWaveFile.Text))
         End If
         If chbAlarmExecuteApp.Checked = True Then
             executeFile(txtAExeFile.Text)
@@ -470,8 +471,9 @@ abc:
         Dim lvwsic = lvwMain.Items
         Dim li As ListViewItem
         For Each li In lvwsic
-            ' Compares the list text with the full DeviceAddress and removes at most one item.
-            If li.SubItems(1).Text = dev.DeviceAddress Then
+            ' Compares the list text with the full DeviceAddress, as AddOneDeviceToLvwAll shows it,
+            ' or with the 12 characters the other rows show, and removes at most one item.
+            If li.SubItems(1).Text = dev.DeviceAddress Or li.SubItems(1).Text = Mid(dev.DeviceAddress, 3, 12) Then
                 lvwMain.Items.Remove(li)
                 Exit For
             End If
@@ -525,8 +527,8 @@ abc:
     End Sub
     '//添加一台设备到ListView
     Public Sub AddOneDeviceToLvwAll(ByVal newDev As TEMPer1W.CDvice)
-        ' Unlike updateLvwMainInfo, this keeps the full address and adds 12 subitems. Subitem 9
-        ' holds "-" and the nickname lands at index 11.
+        ' Unlike updateLvwMainInfo, this keeps the full address. The nickname is subitem 9, as
+        ' selection and mail read it.
         Dim lvwA As New ListViewItem(newDev.DeviceNO.ToString)
         lvwA.SubItems.Add(newDev.DeviceAddress.ToString)
         lvwA.SubItems.Add(newDev.TEMP.ToString)
@@ -536,8 +538,6 @@ abc:
         lvwA.SubItems.Add(newDev.ClibrationTEMP.ToString)
         lvwA.SubItems.Add(newDev.UpperLimit.ToString)
         lvwA.SubItems.Add(newDev.LowerLimit.ToString)
-        lvwA.SubItems.Add("-")
-        lvwA.SubItems.Add("")
         lvwA.SubItems.Add(newDev.NickName)
         lvwMain.Items.Add(lvwA)
     End Sub

@@ -62,9 +62,10 @@ Partial Public Class FormMain
             g = 0
         End If
 
-        If (d >= 0 And d <= 8) Then
+        ' The sign comes from x, as d is 0 for a value between -1 and 0.
+        If (x >= 0 And d <= 8) Then
             protoData = protoData + "0"
-        ElseIf (d >= -8 Or d <= -1) Then
+        ElseIf (x < 0) Then
             protoData = protoData + "1"
             d = -d
         End If
@@ -167,8 +168,8 @@ Err_Trap:
                 Return
             End If
             Dim rowNum As Integer
-            ' txtNO indexes both arrDevice and lvwMain.Items, so the two lists must stay in the
-            ' same order.
+            ' txtNO indexes arrDevice. The row edited is the one selected, as in the alarm-only
+            ' view the rows are not in the order of arrDevice.
             rowNum = CInt(txtNO.Text)
             dev = arrDevice.Item(rowNum)
 
@@ -199,24 +200,25 @@ Err_Trap:
                 dev.NickName = txtNickName.Text
                 MessageBox.Show("setting success")
                 ' Columns 6 to 9 hold calibration, upper limit, lower limit and nickname.
-                lvwMain.Items(rowNum).SubItems(6).Text = txtCalibration.Text
-                lvwMain.Items(rowNum).SubItems(7).Text = txtUpper.Text
-                lvwMain.Items(rowNum).SubItems(8).Text = txtLower.Text
-                lvwMain.Items(rowNum).SubItems(9).Text = txtNickName.Text
+                lvwItemCollection(lvwItemCollection.Count - 1).SubItems(6).Text = txtCalibration.Text
+                lvwItemCollection(lvwItemCollection.Count - 1).SubItems(7).Text = txtUpper.Text
+                lvwItemCollection(lvwItemCollection.Count - 1).SubItems(8).Text = txtLower.Text
+                lvwItemCollection(lvwItemCollection.Count - 1).SubItems(9).Text = txtNickName.Text
                 setCalibration()
                 setNickName()
 
             Else
                 MessageBox.Show(indexHtValue(htShowText, "DeviceError"))
             End If
-            If (isColoseTime) Then
-                TimerReadTemperatrue.Enabled = vbTrue
-                isColoseTime = vbFalse
-            End If
         Catch ex As Exception
             MessageBox.Show("setting fail")
 
             Exit Sub
+        Finally
+            If (isColoseTime) Then
+                TimerReadTemperatrue.Enabled = vbTrue
+                isColoseTime = vbFalse
+            End If
         End Try
 
     End Sub
@@ -453,7 +455,7 @@ findAddressSuc:
                 End If
                 If ((j = 2) And (recLen = 0)) Then
 
-                    If (isSearchDevice(i)) Then
+                    If (Not isSearchDevice(i)) Then
                         isSearchDevice(i) = True
                         i = i - 1
                     End If
@@ -462,6 +464,7 @@ findAddressSuc:
             Next
 
         Next
+        frmLoading.disposeForm()
         isSearchOver = True
     End Sub
 
@@ -531,14 +534,14 @@ findAddressSuc:
                     End If
                     '   ///check next==================================
                     Thread.Sleep(80)
-                    If (i = 126) Then
+                    If (i = 127) Then
                         frmLoading.disposeForm()
                         isSearchOver = True
                         Return
                     End If
                     Exit For
                 ElseIf ((recLen <> 0) And (recLen < 13)) Then
-                    If (i = 126) Then
+                    If (i = 127) Then
                         frmLoading.disposeForm()
                         isSearchOver = True
                         Return
@@ -548,7 +551,7 @@ findAddressSuc:
 
                 ElseIf (recLen > 42) Then
                     SP.DiscardInBuffer()
-                    If (i = 126) Then
+                    If (i = 127) Then
                         frmLoading.disposeForm()
                         isSearchOver = True
                         Return
@@ -556,7 +559,7 @@ findAddressSuc:
                     Exit For
                 End If
 
-                If ((i = 126) And (j = 2)) Then
+                If ((i = 127) And (j = 2)) Then
                     frmLoading.disposeForm()
                     isSearchOver = True
                     Return

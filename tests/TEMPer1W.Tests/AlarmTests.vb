@@ -49,6 +49,17 @@ Public Class AlarmTests
                 SaveTicks(form)
                 Thread.Sleep(1000)
                 Assert.False(File.Exists(mark) Or File.Exists(played))
+                ' A wave outside the program folder is kept with its full path, and played.
+                File.Copy(Path.Combine(Application.StartupPath, wave), Path.Combine(WorkDir, wave))
+                form.txtAWaveFile.Text = Path.Combine(WorkDir, wave)
+                WriteBus("COM1", A & " 40 30 10")
+                ReadTicks(form)
+                SaveTicks(form)
+                For i As Integer = 1 To 50
+                    If File.Exists(played) AndAlso New FileInfo(played).Length > 0 Then Exit For
+                    Thread.Sleep(100)
+                Next
+                Assert.True(File.Exists(played) AndAlso New FileInfo(played).Length > 0)
             End Using
         Finally
             File.Delete(Path.Combine(Application.StartupPath, wave))

@@ -21,9 +21,20 @@ Public Class EditTests
             form.txtNickName.Text = "Porch"
             Raise(form, "txtANickname_Leave")
             Assert.Equal("Porch", Row(form, 1)(9))
+            ' In the alarm-only view, the row selected is the one edited.
+            WriteBus("COM1", A & " 20 30 10", B & " 50 40 5")
+            form.rabAlarming.Checked = True
+            ReadTicks(form, 2)
+            form.lvwMain.Items(0).Selected = True
+            form.txtNickName.Text = "Attic"
+            Said.Clear()
+            Answering(Sub() form.btnUpdateOK.PerformClick())
+            Assert.Equal({"setting success"}, Said)
+            Assert.Equal("Attic", Row(form, 0)(9))
+            Assert.Contains(B & "+Attic", Settings.nickNameList)
         End Using
         Using form As FormMain = OpenMain()
-            Assert.Equal({"0.5", "40", "5", "Hall"}, Row(form, 1).Skip(6))
+            Assert.Equal({"0.5", "40", "5", "Attic"}, Row(form, 1).Skip(6))
         End Using
     End Sub
 
@@ -39,10 +50,15 @@ Public Class EditTests
             Answering(Sub() form.btnUpdateOK.PerformClick())
             Assert.True(form.TimerReadTemperatrue.Enabled)
             form.txtUpper.Text = "40"
+            ' An empty box fails, and reading goes on.
+            form.txtCalibration.Text = ""
+            Answering(Sub() form.btnUpdateOK.PerformClick())
+            Assert.True(form.TimerReadTemperatrue.Enabled)
+            form.txtCalibration.Text = "0"
             WriteBus("COM1", B & " 19 52 0")
             Answering(Sub() form.btnUpdateOK.PerformClick())
             Assert.Equal({"Please select a device in the list first.", "The upper limit must not be below the lower limit.",
-                          "Device error: the adapter or the sensor does not answer."}, Said)
+                          "setting fail", "Device error: the adapter or the sensor does not answer."}, Said)
             Assert.Equal({B & " 19 52 0"}, ReadBus())
             Assert.Equal({"30", "10"}, Row(form, 0).Skip(7).Take(2))
             Assert.True(form.TimerReadTemperatrue.Enabled)
