@@ -25,9 +25,10 @@ Partial Public Class FormMain
 
     Private Sub eumeComPort()
         Dim recentCom As String = My.Settings.recentCOM
-        ' Takes the last port name that GetPortNames returns and saves it as the adapter port.
+        ' Takes the last port name that GetPortNames returns, if any, and saves it as the adapter
+        ' port.
         Dim com_com() As String = System.IO.Ports.SerialPort.GetPortNames
-        My.Settings.Adapter_Port = com_com(com_com.GetUpperBound(0))
+        If com_com.Length > 0 Then My.Settings.Adapter_Port = com_com(com_com.GetUpperBound(0))
         My.Settings.Save()
     End Sub
 
@@ -64,6 +65,7 @@ Partial Public Class FormMain
 
 
             arrDevice.Clear()
+            lvwMain.Items.Clear()
             ' Numbering and the round-robin position restart at zero for the new list.
             turnNO = 0
             deviceNO = 0
@@ -245,8 +247,8 @@ Partial Public Class FormMain
             End Try
         Finally
             ' This runs whether or not opening succeeded. The adapter's actual name and port are
-            ' saved for the next start. Any failure in this block is caught and ignored, and
-            ' loading still completes.
+            ' saved for the next start. Any failure in this block is caught and shown in
+            ' labErorrMsg, and loading still completes.
             Try
                 My.Settings.Adapter_Name = adapter.getAdapterName
                 My.Settings.Adapter_Port = adapter.getPortName
@@ -331,14 +333,15 @@ Partial Public Class FormMain
 
                 rabNormal.Checked = True
             Catch exFinally As Exception
+                labErorrMsg.Text = exFinally.ToString
             End Try
 
         End Try
 
         isFormLoadOver = True
 
-        Me.TimerReadTemperatrue.Enabled = True
-        timSaveFileAndAlarm.Enabled = True
+        Me.TimerReadTemperatrue.Enabled = rabRead.Checked
+        timSaveFileAndAlarm.Enabled = rabRead.Checked
     End Sub
 
     ''' <summary>
@@ -463,11 +466,12 @@ Partial Public Class FormMain
     Private Sub TimerReadTemperatrue_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerReadTemperatrue.Tick
 
         If isFormLoadOver = True Then
+            Dim exclusive As Boolean = False
             Try
 
-                ' Blocks until this thread has sole use of the adapter. It is released after
-                ' turnNO advances.
-                adapter.beginExclusive(True)
+                ' Blocks until this thread has sole use of the adapter. It is released at the end,
+                ' also when the tick fails.
+                exclusive = adapter.beginExclusive(True)
 
                 ' One sensor is read per tick, in turn, so with three sensors the order is 0, 1,
                 ' 2, 0. With an empty list, Item(0) throws and the outer handler shows the
@@ -557,9 +561,10 @@ Partial Public Class FormMain
                 End Try
 
                 turnNO += 1
-                adapter.endExclusive()
             Catch ex As Exception
                 labErorrMsg.Text = ex.ToString
+            Finally
+                If exclusive Then adapter.endExclusive()
             End Try
         End If
     End Sub

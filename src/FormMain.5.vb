@@ -79,11 +79,16 @@ Partial Public Class FormMain
                         cDevice.IsFirstData = True
                         arrDevice.Add(cDevice)
                         deviceNO = deviceNO + 1
+                        ' An inverted pair is replaced by 52 / 0 on this sensor, in the record
+                        ' and so in the row, as at load.
                         If setHigh < setLow Then
                             setHigh = 52.0
                             setLow = 0.0
-                            owd_18B20.setTemperatureAlarm(com.dalsemi.onewire.container.TemperatureContainer.ALARM_HIGH, setHigh, state)
-                            owd_18B20.setTemperatureAlarm(com.dalsemi.onewire.container.TemperatureContainer.ALARM_LOW, setLow, state)
+                            tc.setTemperatureAlarm(com.dalsemi.onewire.container.TemperatureContainer.ALARM_HIGH, setHigh, state)
+                            tc.setTemperatureAlarm(com.dalsemi.onewire.container.TemperatureContainer.ALARM_LOW, setLow, state)
+                            tc.writeDevice(state)
+                            cDevice.UpperLimit = setHigh
+                            cDevice.LowerLimit = setLow
                         End If
                         ' Option Strict Off turns the integer into the item text, so the first
                         ' column shows the row number from 0.
@@ -325,16 +330,15 @@ Public Class LanguageSwitch
         Dim xmlDoc As System.Xml.XmlDocument
         Dim xmlNode, xmlchildNode As System.Xml.XmlNode
 
-        ' This relative path resolves against the current working directory, not
-        ' Application.StartupPath.
-        xmlReader = New System.Xml.XmlTextReader("languageConfig/LanguageDefine.xml") With {.XmlResolver = Nothing}
+        ' The path is based on the executable folder, as for the other language files.
+        xmlReader = New System.Xml.XmlTextReader(Application.StartupPath & "\languageConfig\LanguageDefine.xml") With {.XmlResolver = Nothing}
         xmlDoc = New System.Xml.XmlDocument
         xmlDoc.Load(xmlReader)
         xmlNode = xmlDoc.DocumentElement
         ' If the DefaultLanguage element is missing, xmlchildNode is Nothing and the next line
         ' throws.
         xmlchildNode = xmlNode.SelectSingleNode("DefaultLanguage")
-        Dim lang As String = xmlchildNode.ToString
+        Dim lang As String = String.Empty
         If xmlchildNode.InnerText <> "" Then
             lang = xmlchildNode.InnerText
         End If
@@ -350,11 +354,11 @@ Public Class LanguageSwitch
         Dim dsLanguageDefine As DataSet = New DataSet
         ' ReadXml infers a table named after the Language element, and Rows(0) must exist.
         ' WriteXml then rewrites the whole file with the current values.
-        dsLanguageDefine.ReadXml("languageConfig/LanguageDefine.xml")
+        dsLanguageDefine.ReadXml(Application.StartupPath & "\languageConfig\LanguageDefine.xml")
         Dim dtLanguageDefine As DataTable = dsLanguageDefine.Tables("Language")
         dtLanguageDefine.Rows(0)("DefaultLanguage") = lang
         dsLanguageDefine.AcceptChanges()
-        dsLanguageDefine.WriteXml("languageConfig/LanguageDefine.xml")
+        dsLanguageDefine.WriteXml(Application.StartupPath & "\languageConfig\LanguageDefine.xml")
 
     End Sub
 
@@ -373,33 +377,33 @@ Public Class LanguageSwitch
         strPath = Application.StartupPath
         info = New IO.FileInfo(strPath & "\languageConfig/AppResource_" & lang & ".xml")
         If info.Exists = False Then '若文件不存在  
-            xmlReader = New System.Xml.XmlTextReader(strPath & "\languageConfig/AppResource_English.xml")
+            xmlReader = New System.Xml.XmlTextReader(strPath & "\languageConfig/AppResource_English.xml") With {.XmlResolver = Nothing}
         Else
             xmlReader = New System.Xml.XmlTextReader(strPath & "\languageConfig/AppResource_" & lang & ".xml") With {.XmlResolver = Nothing}
-            xmlDoc = New System.Xml.XmlDocument
-            xmlDoc.Load(xmlReader)
-            xmlNode = xmlDoc.DocumentElement
-            ' frmName goes inside single quotes, so a name containing an apostrophe breaks the
-            ' XPath. Name is matched as a child element, not an attribute.
-            xmlNodeList = xmlNode.SelectNodes("Form[Name='" & frmName & "']/Controls/Control")
-
-            For Each node As System.Xml.XmlNode In xmlNodeList
-                Try
-                    Dim name As System.Xml.XmlNode = node.SelectSingleNode("@name")
-                    Dim text As System.Xml.XmlNode = node.SelectSingleNode("@text")
-
-
-                    If name.InnerText <> "" Then
-                        ' Hashtable.Add throws ArgumentException on a duplicate name, and that is
-                        ' not caught here, so the whole load fails.
-                        resultHashtable.Add(name.InnerText, text.InnerText)
-                    End If
-                Catch ex As FormatException
-                    Console.WriteLine(ex.ToString())
-                End Try
-            Next
-
         End If
+        xmlDoc = New System.Xml.XmlDocument
+        xmlDoc.Load(xmlReader)
+        xmlNode = xmlDoc.DocumentElement
+        ' frmName goes inside single quotes, so a name containing an apostrophe breaks the
+        ' XPath. Name is matched as a child element, not an attribute.
+        xmlNodeList = xmlNode.SelectNodes("Form[Name='" & frmName & "']/Controls/Control")
+
+        For Each node As System.Xml.XmlNode In xmlNodeList
+            Try
+                Dim name As System.Xml.XmlNode = node.SelectSingleNode("@name")
+                Dim text As System.Xml.XmlNode = node.SelectSingleNode("@text")
+
+
+                If name.InnerText <> "" Then
+                    ' Hashtable.Add throws ArgumentException on a duplicate name, and that is
+                    ' not caught here, so the whole load fails.
+                    resultHashtable.Add(name.InnerText, text.InnerText)
+                End If
+            Catch ex As FormatException
+                Console.WriteLine(ex.ToString())
+            End Try
+        Next
+
         xmlReader.Close()
         Return resultHashtable
 
@@ -420,31 +424,31 @@ Public Class LanguageSwitch
         strPath = Application.StartupPath
         info = New IO.FileInfo(strPath & "\languageConfig/AppResource_" & lang & ".xml")
         If info.Exists = False Then '若文件不存在  
-            xmlReader = New System.Xml.XmlTextReader(strPath & "\languageConfig/AppResource_English.xml")
+            xmlReader = New System.Xml.XmlTextReader(strPath & "\languageConfig/AppResource_English.xml") With {.XmlResolver = Nothing}
         Else
             xmlReader = New System.Xml.XmlTextReader(strPath & "\languageConfig/AppResource_" & lang & ".xml") With {.XmlResolver = Nothing}
-            xmlDoc = New System.Xml.XmlDocument
-            xmlDoc.Load(xmlReader)
-            xmlNode = xmlDoc.DocumentElement
-            ' Same lookup as ReadResource, but for the ShowText/Items/Item section, which holds
-            ' message text rather than control captions.
-            xmlNodeList = xmlNode.SelectNodes("ShowText[Name='" & frmName & "']/Items/Item")
-
-            For Each node As System.Xml.XmlNode In xmlNodeList
-                Try
-                    Dim name As System.Xml.XmlNode = node.SelectSingleNode("@name")
-                    Dim text As System.Xml.XmlNode = node.SelectSingleNode("@text")
-
-
-                    If name.InnerText <> "" Then
-                        resultHashtable.Add(name.InnerText, text.InnerText)
-                    End If
-                Catch ex As FormatException
-                    Console.WriteLine(ex.ToString())
-                End Try
-            Next
-
         End If
+        xmlDoc = New System.Xml.XmlDocument
+        xmlDoc.Load(xmlReader)
+        xmlNode = xmlDoc.DocumentElement
+        ' Same lookup as ReadResource, but for the ShowText/Items/Item section, which holds
+        ' message text rather than control captions.
+        xmlNodeList = xmlNode.SelectNodes("ShowText[Name='" & frmName & "']/Items/Item")
+
+        For Each node As System.Xml.XmlNode In xmlNodeList
+            Try
+                Dim name As System.Xml.XmlNode = node.SelectSingleNode("@name")
+                Dim text As System.Xml.XmlNode = node.SelectSingleNode("@text")
+
+
+                If name.InnerText <> "" Then
+                    resultHashtable.Add(name.InnerText, text.InnerText)
+                End If
+            Catch ex As FormatException
+                Console.WriteLine(ex.ToString())
+            End Try
+        Next
+
         xmlReader.Close()
         Return resultHashtable
 

@@ -4,8 +4,8 @@ Imports System.Reflection
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Each test gets its own bus folder, record folder, languageConfig/LanguageDefine.xml and
-''' settings, and opens FormMain the way My.Application does. Dialogs that open meanwhile are
+''' Each test gets its own bus folder, record folder, languageConfig/LanguageDefine.xml (beside
+''' this assembly, rewritten for each) and settings, and opens FormMain the way My.Application does. Dialogs that open meanwhile are
 ''' answered, never waited on.
 ''' </summary>
 Friend Module Harness
@@ -15,6 +15,7 @@ Friend Module Harness
     Public Const C As String = "A50000021BD9F328"
 
     Public WorkDir As String
+    Public ReadOnly LanguageDefine As String = Path.Combine(Application.StartupPath, "languageConfig", "LanguageDefine.xml")
     ''' <summary>The texts of the message boxes shown since NewWorld.</summary>
     Public Said As New List(Of String)
 
@@ -66,14 +67,13 @@ Friend Module Harness
     End Property
 
     ''' <summary>
-    ''' The test's home as the work folder and current directory, with the given sensor lines on
-    ''' port COM1, the default settings past the first run, and English.
+    ''' The test's home as the work folder and current directory (not the program's folder), with
+    ''' the given sensor lines on port COM1, the default settings past the first run, and English.
     ''' </summary>
     Sub NewWorld(ParamArray sensors() As String)
         WorkDir = Environment.GetEnvironmentVariable("HOME")
         Directory.CreateDirectory(Path.Combine(WorkDir, "bus"))
-        Directory.CreateDirectory(Path.Combine(WorkDir, "languageConfig"))
-        File.WriteAllText(Path.Combine(WorkDir, "languageConfig", "LanguageDefine.xml"), "<Language><DefaultLanguage>English</DefaultLanguage></Language>")
+        File.WriteAllText(LanguageDefine, "<Language><DefaultLanguage>English</DefaultLanguage></Language>")
         Environment.SetEnvironmentVariable("ONEWIRE_BUS", Path.Combine(WorkDir, "bus"))
         Environment.CurrentDirectory = WorkDir
         WriteBus("COM1", sensors)

@@ -41,6 +41,17 @@ Public Class ReadingTests
                 form.btnRefresh.PerformClick()
                 Assert.False(form.TimerReadTemperatrue.Enabled)
             Next
+            ' A tick that fails on an empty bus gives the adapter back.
+            WriteBus("COM1")
+            form.btnRefresh.PerformClick()
+            ReadTicks(form)
+            Dim other As com.dalsemi.onewire.adapter.DSPortAdapter = com.dalsemi.onewire.OneWireAccessProvider.getAdapter("{DS9097U_DS9480}", "COM1")
+            Assert.True(Threading.Tasks.Task.Run(Function() other.beginExclusive(False)).Result)
+        End Using
+        ' Stop saved: the next start does not read.
+        Settings.rabReadOrStop = False
+        Using form As FormMain = OpenMain()
+            Assert.False(form.TimerReadTemperatrue.Enabled Or form.timSaveFileAndAlarm.Enabled)
         End Using
     End Sub
 
@@ -83,12 +94,19 @@ Public Class ReadingTests
             ReadTicks(form, 4)
             Assert.Equal({"0000021BFF01"}, Addresses(form))
             Assert.Equal("3", Row(form, 0)(0))
+            ' Gone from the bus, it loses its row at the next refresh.
+            WriteBus("COM1", A & " 20 30 10", B & " 20 30 10", C & " 25 30 10")
+            form.btnRefresh.PerformClick()
+            Assert.Empty(Addresses(form))
 
             form.rabNormal.Checked = True
-            Assert.Equal(4, form.lvwMain.Items.Count)
-            WriteBus("COM1", A & " 20 30 10", C & " 25 30 10")
+            Assert.Equal(3, form.lvwMain.Items.Count)
+            WriteBus("COM1", A & " 20 30 10", C & " 25 10 30")
             form.btnRefresh.PerformClick()
             Assert.Equal({"0000021B8C7E", "0000021BD9F3"}, Addresses(form))
+            ' C's inverted limits are rewritten to 52 / 0, on the sensor and in the list.
+            Assert.Equal(C & " 25 52 0", ReadBus()(1))
+            Assert.Equal({"52", "0"}, Row(form, 1).Skip(7).Take(2))
         End Using
     End Sub
 
@@ -136,13 +154,16 @@ Public Class ReadingTests
     Public Sub LanguageBoxSwitchesTextsAndIsSaved()
         If RanApart(Me) Then Return
         NewWorld(A & " 20 30 10")
+        ' A language without a resource file shows English.
+        File.WriteAllText(LanguageDefine, "<Language><DefaultLanguage>Deutsch</DefaultLanguage></Language>")
         Using form As FormMain = OpenMain()
+            Assert.Equal("Temperature", form.lvwMain.Columns(2).Text)
             Assert.Equal("Reading", form.rabRead.Text)
             form.cboLanguage.SelectedValue = "Chinese"
             Assert.Equal("读取", form.rabRead.Text)
             Assert.Equal("温度", form.lvwMain.Columns(2).Text)
             Assert.Equal("0000021B8C7E", Row(form, 0)(1))
-            Assert.Contains("<DefaultLanguage>Chinese</DefaultLanguage>", File.ReadAllText("languageConfig/LanguageDefine.xml"))
+            Assert.Contains("<DefaultLanguage>Chinese</DefaultLanguage>", File.ReadAllText(LanguageDefine))
         End Using
     End Sub
 

@@ -18,7 +18,7 @@ Public Class StartTests
                                               language.btnLanguageOk.PerformClick()
                                               Return True
                                           End Function)
-            Assert.Contains("<DefaultLanguage>Chinese</DefaultLanguage>", File.ReadAllText("languageConfig/LanguageDefine.xml"))
+            Assert.Contains("<DefaultLanguage>Chinese</DefaultLanguage>", File.ReadAllText(LanguageDefine))
             Assert.False(Settings.firstRunProgramer)
             Assert.True(form.Enabled)
             Assert.Equal("实时数据", form.tabRealData.Text)
