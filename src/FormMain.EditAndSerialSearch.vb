@@ -149,11 +149,11 @@ Err_Trap:
     ''' Convert.ToByte throws.
     ''' </summary>
     Public Sub convertToHex(ByVal source As Integer, ByRef hight As Byte, ByRef lower As Byte)
-        Dim mfinger As String = Convert.ToString(source, 16)
-        If (source < 0) Then mfinger = Microsoft.VisualBasic.Right(mfinger, 4)
-        lower = Convert.ToByte(Microsoft.VisualBasic.Right(mfinger, 2), 16)
-        If (mfinger.Length >= 3) Then
-            hight = Convert.ToByte(mfinger.Substring(0, mfinger.Length - 2), 16)
+        Dim hexDigits As String = Convert.ToString(source, 16)
+        If (source < 0) Then hexDigits = Microsoft.VisualBasic.Right(hexDigits, 4)
+        lower = Convert.ToByte(Microsoft.VisualBasic.Right(hexDigits, 2), 16)
+        If (hexDigits.Length >= 3) Then
+            hight = Convert.ToByte(hexDigits.Substring(0, hexDigits.Length - 2), 16)
         Else
             hight = &H0
         End If
@@ -733,12 +733,12 @@ findAddressSuc:
         Dim keyV As String = String.Empty
         Dim hsDevice As Hashtable = New Hashtable
         Dim dev As CDvice
-        Dim nickNamePare As DictionaryEntry
+        Dim calibrationPair As DictionaryEntry
         Dim tmpStr() As String = New String(3) {}
         Dim recv As String = My.Settings.CalibrationList
         For m = 0 To recv.Split(vbCrLf.ToCharArray()).GetUpperBound(0) - 1
-            Dim nickname As String = recv.Split(vbCrLf.ToCharArray())(m)
-            tmpStr = nickname.Split("+")
+            Dim calibration As String = recv.Split(vbCrLf.ToCharArray())(m)
+            tmpStr = calibration.Split("+")
             hsDevice.Add(tmpStr(0), tmpStr(1))
         Next
         Dim bFind As Boolean
@@ -747,8 +747,8 @@ findAddressSuc:
 
             bFind = vbFalse
             dev = arrDevice.Item(i)
-            For Each nickNamePare In hsDevice
-                Dim item As DictionaryEntry = nickNamePare
+            For Each calibrationPair In hsDevice
+                Dim item As DictionaryEntry = calibrationPair
                 If (item.Key = dev.DeviceAddress) Then
                     bFind = vbTrue
                     item.Value = dev.ClibrationTEMP
@@ -792,17 +792,17 @@ findAddressSuc:
 
     Private Function getCalibration(ByVal inDev As CDvice) As Double
         Dim hsDevice As Hashtable = New Hashtable
-        Dim nickNamePare As DictionaryEntry
+        Dim calibrationPair As DictionaryEntry
         Dim tmpStr() As String = New String(3) {}
         Dim recv As String = My.Settings.CalibrationList
         For m = 0 To recv.Split(vbCrLf.ToCharArray()).GetUpperBound(0) - 1
-            Dim nickname As String = recv.Split(vbCrLf.ToCharArray())(m)
-            tmpStr = nickname.Split("+")
+            Dim calibration As String = recv.Split(vbCrLf.ToCharArray())(m)
+            tmpStr = calibration.Split("+")
             hsDevice.Add(tmpStr(0), tmpStr(1))
         Next
 
-        For Each nickNamePare In hsDevice
-            Dim item As DictionaryEntry = nickNamePare
+        For Each calibrationPair In hsDevice
+            Dim item As DictionaryEntry = calibrationPair
             If (item.Key = inDev.DeviceAddress) Then
                 Return Val(item.Value)
             End If

@@ -27,8 +27,8 @@ Partial Public Class FormMain
         Dim recentCom As String = My.Settings.recentCOM
         ' Takes the last port name that GetPortNames returns, if any, and saves it as the adapter
         ' port.
-        Dim com_com() As String = System.IO.Ports.SerialPort.GetPortNames
-        If com_com.Length > 0 Then My.Settings.Adapter_Port = com_com(com_com.GetUpperBound(0))
+        Dim portNames() As String = System.IO.Ports.SerialPort.GetPortNames
+        If portNames.Length > 0 Then My.Settings.Adapter_Port = portNames(portNames.GetUpperBound(0))
         My.Settings.Save()
     End Sub
 
@@ -72,8 +72,8 @@ Partial Public Class FormMain
             lastCurveNO = 0
 
             Dim iNum As Integer = 0
-            Dim dealarmh_14 As Double = 0
-            Dim dealarml_14 As Double = 0
+            Dim setHigh As Double = 0
+            Dim setLow As Double = 0
 
 
             Do While owd_enum.hasMoreElements 'Travel all the device
@@ -83,29 +83,29 @@ Partial Public Class FormMain
                     tc = owd
                     state = CType(tc, OneWireSensor).readDevice
                     ' get the high and low alarm settings
-                    dealarmh_14 = tc.getTemperatureAlarm(1, state)
-                    dealarml_14 = tc.getTemperatureAlarm(0, state)
+                    setHigh = tc.getTemperatureAlarm(1, state)
+                    setLow = tc.getTemperatureAlarm(0, state)
                     If My.Settings.UnitCOrF = False Then
-                        dealarmh_14 = convertToFahrenheit(dealarmh_14)
-                        dealarml_14 = convertToFahrenheit(dealarml_14)
+                        setHigh = convertToFahrenheit(setHigh)
+                        setLow = convertToFahrenheit(setLow)
                     End If
 
                     Dim b As Boolean = False
-                    For Each dvice_18B20 As CDvice In arrDevice
-                        If dvice_18B20.DeviceAddress = owd.getAddressAsString Then
+                    For Each aDvice As CDvice In arrDevice
+                        If aDvice.DeviceAddress = owd.getAddressAsString Then
                             b = True
                         End If
                     Next
 
-                    Dim dvie_18B20 As New CDvice
-                    dvie_18B20.DeviceNO = deviceNO
-                    dvie_18B20.DeviceAddress = owd.getAddressAsString
-                    dvie_18B20.ClibrationTEMP = getCalibration(dvie_18B20)
-                    dvie_18B20.UpperLimit = dealarmh_14
-                    dvie_18B20.LowerLimit = dealarml_14
-                    dvie_18B20.NickName = getNickName(dvie_18B20)
-                    dvie_18B20.IsFirstData = True
-                    arrDevice.Add(dvie_18B20)
+                    Dim cDevice As New CDvice
+                    cDevice.DeviceNO = deviceNO
+                    cDevice.DeviceAddress = owd.getAddressAsString
+                    cDevice.ClibrationTEMP = getCalibration(cDevice)
+                    cDevice.UpperLimit = setHigh
+                    cDevice.LowerLimit = setLow
+                    cDevice.NickName = getNickName(cDevice)
+                    cDevice.IsFirstData = True
+                    arrDevice.Add(cDevice)
 
                     deviceNO += 1
 
@@ -137,9 +137,9 @@ Partial Public Class FormMain
         Me.TimerReadTemperatrue.Enabled = False
         timSaveFileAndAlarm.Enabled = False
 
-        Dim sTest As String = LanguageSwitch.ReadDefaultLanguage()
-        LanguageSwitch.getNames(Me, sTest)
-        htShowText = LanguageSwitch.ReadShowTextResource(Me.Name, sTest)
+        Dim language As String = LanguageSwitch.ReadDefaultLanguage()
+        LanguageSwitch.getNames(Me, language)
+        htShowText = LanguageSwitch.ReadShowTextResource(Me.Name, language)
 
         cboLanguage.DataSource = LanguageSwitch.GetLanguageList()
         cboLanguage.DisplayMember = "languageName"
@@ -162,7 +162,7 @@ Partial Public Class FormMain
         'read resource
         For i = 0 To cboLanguage.Items.Count - 1
             ' Selects the row whose second column equals the saved language value.
-            If CType(cboLanguage.DataSource, DataTable).Rows(i).Item(1) = sTest Then
+            If CType(cboLanguage.DataSource, DataTable).Rows(i).Item(1) = language Then
                 cboLanguage.SelectedIndex = i
                 Exit For
             End If
@@ -260,8 +260,8 @@ Partial Public Class FormMain
                 owd_enum = adapter.getAllDeviceContainers
 
                 Dim iNum As Integer = 0
-                Dim dealarmh_14 As Double = 0
-                Dim dealarml_14 As Double = 0
+                Dim setHigh As Double = 0
+                Dim setLow As Double = 0
 
                 Do While owd_enum.hasMoreElements 'Travel all the device
                     owd = owd_enum.nextElement
@@ -270,38 +270,38 @@ Partial Public Class FormMain
                         tc = CType(owd, com.dalsemi.onewire.container.TemperatureContainer)
                         state = CType(tc, OneWireSensor).readDevice
                         ' get the high and low alarm settings
-                        dealarmh_14 = tc.getTemperatureAlarm(1, state)
-                        dealarml_14 = tc.getTemperatureAlarm(0, state)
+                        setHigh = tc.getTemperatureAlarm(1, state)
+                        setLow = tc.getTemperatureAlarm(0, state)
 
                         If My.Settings.UnitCOrF = False Then
-                            dealarmh_14 = convertToFahrenheit(dealarmh_14)
-                            dealarml_14 = convertToFahrenheit(dealarml_14)
+                            setHigh = convertToFahrenheit(setHigh)
+                            setLow = convertToFahrenheit(setLow)
                         End If
 
-                        Dim dvie_18B20 As New CDvice
-                        dvie_18B20.DeviceNO = deviceNO
-                        dvie_18B20.DeviceAddress = owd.getAddressAsString
-                        dvie_18B20.ClibrationTEMP = getCalibration(dvie_18B20)
-                        dvie_18B20.UpperLimit = dealarmh_14
-                        dvie_18B20.LowerLimit = dealarml_14
-                        dvie_18B20.NickName = getNickName(dvie_18B20)
-                        dvie_18B20.IsFirstData = True
-                        arrDevice.Add(dvie_18B20)
+                        Dim cDevice As New CDvice
+                        cDevice.DeviceNO = deviceNO
+                        cDevice.DeviceAddress = owd.getAddressAsString
+                        cDevice.ClibrationTEMP = getCalibration(cDevice)
+                        cDevice.UpperLimit = setHigh
+                        cDevice.LowerLimit = setLow
+                        cDevice.NickName = getNickName(cDevice)
+                        cDevice.IsFirstData = True
+                        arrDevice.Add(cDevice)
                         deviceNO += 1
 
                         ' An inverted pair from the sensor (high below low) is replaced by 52
                         ' upper and 0 lower. The pair is written to the sensor's alarm registers
                         ' and copied into the record, so the list shows the written values.
-                        If dealarmh_14 < dealarml_14 Then
-                            dealarmh_14 = 52
-                            dealarml_14 = 0
-                            owd_18B20 = adapter.getDeviceContainer(dvie_18B20.DeviceAddress)
+                        If setHigh < setLow Then
+                            setHigh = 52
+                            setLow = 0
+                            owd_18B20 = adapter.getDeviceContainer(cDevice.DeviceAddress)
                             state = owd_18B20.readDevice
-                            owd_18B20.setTemperatureAlarm(1, dealarmh_14, state)
-                            owd_18B20.setTemperatureAlarm(0, dealarml_14, state)
+                            owd_18B20.setTemperatureAlarm(1, setHigh, state)
+                            owd_18B20.setTemperatureAlarm(0, setLow, state)
                             owd_18B20.writeDevice(state)
-                            dvie_18B20.UpperLimit = dealarmh_14
-                            dvie_18B20.LowerLimit = dealarml_14
+                            cDevice.UpperLimit = setHigh
+                            cDevice.LowerLimit = setLow
                         End If
 
                         ' Sub-item order must stay as follows: 0 number, 1 address, 2 temperature,
@@ -311,15 +311,15 @@ Partial Public Class FormMain
                         ' Keeps the 12 characters after the first two of the address string. This
                         ' shortened form is the key every later row lookup matches against, so all
                         ' lookups must cut it the same way.
-                        Lvi.SubItems.Add(dvie_18B20.DeviceAddress.Substring(2, 12))
+                        Lvi.SubItems.Add(cDevice.DeviceAddress.Substring(2, 12))
                         Lvi.SubItems.Add("-")
                         Lvi.SubItems.Add("-")
                         Lvi.SubItems.Add("-")
                         Lvi.SubItems.Add("-")
-                        Lvi.SubItems.Add(dvie_18B20.ClibrationTEMP)
-                        Lvi.SubItems.Add(dvie_18B20.UpperLimit)
-                        Lvi.SubItems.Add(dvie_18B20.LowerLimit)
-                        Lvi.SubItems.Add(dvie_18B20.NickName)
+                        Lvi.SubItems.Add(cDevice.ClibrationTEMP)
+                        Lvi.SubItems.Add(cDevice.UpperLimit)
+                        Lvi.SubItems.Add(cDevice.LowerLimit)
+                        Lvi.SubItems.Add(cDevice.NickName)
                         lvwMain.Items.Add(Lvi) 'Add line of the listview
                         iNum += 1
 
@@ -420,27 +420,27 @@ Partial Public Class FormMain
                 lvwItm.SubItems.Item(4).Text = Format(k.MinTEMP, "00.00")
                 lvwItm.SubItems.Item(5).Text = Format(k.AvgTEMP, "00.00")
                 lvwItm.BackColor = Color.LightBlue
-                Dim tempThanMaxValue As Boolean
+                Dim outOfLimits As Boolean
                 ' The limits are parsed back from the row text. If parsing fails, the row stays
                 ' light blue.
                 Try
                     Dim currentTemp As Double = Convert.ToDouble(lvwItm.SubItems.Item(2).Text)
-                    Dim overUpperLimit As Double = Convert.ToDouble(lvwItm.SubItems.Item(7).Text)
-                    Dim underLowerLimit As Double = Convert.ToDouble(lvwItm.SubItems.Item(8).Text)
-                    If currentTemp > overUpperLimit Then
-                        tempThanMaxValue = True
+                    Dim upperLimit As Double = Convert.ToDouble(lvwItm.SubItems.Item(7).Text)
+                    Dim lowerLimit As Double = Convert.ToDouble(lvwItm.SubItems.Item(8).Text)
+                    If currentTemp > upperLimit Then
+                        outOfLimits = True
                     End If
 
-                    If currentTemp < underLowerLimit Then
-                        tempThanMaxValue = True
+                    If currentTemp < lowerLimit Then
+                        outOfLimits = True
                     End If
 
-                    If tempThanMaxValue Then
+                    If outOfLimits Then
                         lvwItm.BackColor = Color.Red
                     Else
                         lvwItm.BackColor = Color.Green
                     End If
-                    tempThanMaxValue = False
+                    outOfLimits = False
                 Catch ex As Exception
                 End Try
             End If

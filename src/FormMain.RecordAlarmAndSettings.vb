@@ -28,7 +28,7 @@ Partial Public Class FormMain
         ' A missing file is ignored without notice, here and in executeFile.
         If IO.File.Exists(soundFile) Then
             Dim ps As New PlaySound
-            ps.a(soundFile)
+            ps.Play(soundFile)
         End If
 
     End Sub

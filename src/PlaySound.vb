@@ -6,7 +6,7 @@ Public Class PlaySound
     ''' <summary>
     ''' Plays the .wav file once, without waiting for it to end.
     ''' </summary>
-    Public Sub a(ByVal soundFile As String)
+    Public Sub Play(ByVal soundFile As String)
         Dim player As New System.Media.SoundPlayer(soundFile)
         player.Play()
     End Sub
