@@ -181,8 +181,8 @@ Err_Trap:
             ' Periodic reads are paused while the scratchpad is rewritten. isColoseTime records
             ' that this handler paused them, so only this handler turns them back on.
             If (TimerReadTemperatrue.Enabled) Then
-                TimerReadTemperatrue.Enabled = vbFalse
-                isColoseTime = vbTrue
+                TimerReadTemperatrue.Enabled = False
+                isColoseTime = True
             End If
 
             If (adapter.isPresent(dev.DeviceAddress)) Then
@@ -216,8 +216,8 @@ Err_Trap:
             Exit Sub
         Finally
             If (isColoseTime) Then
-                TimerReadTemperatrue.Enabled = vbTrue
-                isColoseTime = vbFalse
+                TimerReadTemperatrue.Enabled = True
+                isColoseTime = False
             End If
         End Try
 
@@ -227,7 +227,7 @@ Err_Trap:
         If (chbAutoTest.Checked) Then
             ' The counter allows at most 20 sends with the test account.
             If (My.Settings.TestEmailCount >= 21) Then
-                chbAutoTest.Checked = vbFalse
+                chbAutoTest.Checked = False
                 MessageBox.Show("You can only use the test e-mail 20 times", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
             End If
@@ -235,18 +235,18 @@ Err_Trap:
             txtMailEmail.Text = "test@devicemaker.example"
             txtMailUsername.Text = "test"
             txtMailPassword.Text = "<password>"
-            txtMailSMTP.ReadOnly = vbTrue
-            txtMailEmail.ReadOnly = vbTrue
-            txtMailUsername.ReadOnly = vbTrue
-            txtMailPassword.ReadOnly = vbTrue
+            txtMailSMTP.ReadOnly = True
+            txtMailEmail.ReadOnly = True
+            txtMailUsername.ReadOnly = True
+            txtMailPassword.ReadOnly = True
 
         Else
             ' Unchecking restores the saved mail settings over the test values.
             emailConfig()
-            txtMailSMTP.ReadOnly = vbFalse
-            txtMailEmail.ReadOnly = vbFalse
-            txtMailUsername.ReadOnly = vbFalse
-            txtMailPassword.ReadOnly = vbFalse
+            txtMailSMTP.ReadOnly = False
+            txtMailEmail.ReadOnly = False
+            txtMailUsername.ReadOnly = False
+            txtMailPassword.ReadOnly = False
 
         End If
     End Sub
@@ -262,10 +262,10 @@ Err_Trap:
         ' Setting one radio button to False does not check its partner, so the branch checks the
         ' other button explicitly.
         If (My.Settings.MailSendTypeSericeORLimite) Then
-            rabSeriateSending.Checked = vbTrue
+            rabSeriateSending.Checked = True
 
         Else
-            rabOverLimiteSending.Checked = vbTrue
+            rabOverLimiteSending.Checked = True
         End If
     End Sub
 
@@ -283,14 +283,14 @@ Err_Trap:
             dev = New CDvice
             dev.DeviceAddress = myReciveBuffer(0)
             dev.ClibrationTEMP = getRestoreData(myReciveBuffer(3))
-            dev.IsFirstData = vbTrue
+            dev.IsFirstData = True
             dev.AliveTiem = 10
             ' The stored limits are shifted by the sensor's calibration offset and then converted
             ' to Fahrenheit when that unit is selected.
             dev.UpperLimit = dev.UpperLimit + dev.ClibrationTEMP
             dev.LowerLimit = dev.LowerLimit + dev.ClibrationTEMP
 
-            If (Unit_COrF = vbFalse) Then
+            If (Unit_COrF = False) Then
                 dev.UpperLimit = TempCtoF(dev.UpperLimit)
                 dev.LowerLimit = TempCtoF(dev.LowerLimit)
             End If
@@ -309,15 +309,15 @@ Err_Trap:
             AddOneDeviceToLvwAll(dev)
 
 
-            Return vbTrue
+            Return True
 
         End If
-        Return vbFalse
+        Return False
 findAddressSuc:
     End Function
 
     Private Sub SearchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        rabStopRead.Checked = vbTrue
+        rabStopRead.Checked = True
         Dim selPort As New FormSelectPort()
         selPort.ShowDialog()
 
@@ -363,7 +363,7 @@ findAddressSuc:
                 Exit For
             End If
         Next
-        Return vbFalse
+        Return False
     End Function
 
     Public Sub searchRecentDevice()
@@ -579,7 +579,7 @@ findAddressSuc:
     End Sub
 
     Private Sub AddNewDeviceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        rabStopRead.Checked = vbTrue
+        rabStopRead.Checked = True
         Dim selPort As New FormAddNewDev()
         selPort.ShowDialog()
     End Sub
@@ -608,11 +608,11 @@ findAddressSuc:
         Dim flag As Byte = 0
         ' Flag values: both set gives 0, temperature only gives 1, the second flag only gives 2,
         ' neither gives 3.
-        If (temp = vbTrue And hum = vbTrue) Then
+        If (temp = True And hum = True) Then
             flag = 0
-        ElseIf (temp = vbTrue) Then
+        ElseIf (temp = True) Then
             flag = 1
-        ElseIf (hum = vbTrue) Then
+        ElseIf (hum = True) Then
             flag = 2
         Else
             flag = 3
@@ -694,10 +694,10 @@ findAddressSuc:
             hsDevice.Add(tmpStr(0), tmpStr(1))
         Next
         Dim bFind As Boolean
-        bFind = vbFalse
+        bFind = False
         For i = 0 To arrDevice.Count - 1
 
-            bFind = vbFalse
+            bFind = False
             dev = arrDevice.Item(i)
             For Each nickNamePare In hsDevice
                 ' Leaving the loop right after Remove and Add matters: a Hashtable enumerator
@@ -707,14 +707,14 @@ findAddressSuc:
                 ' Stored keys are strings and DeviceAddress is a Byte, so this compares them with
                 ' late binding, and "5" matches address 5.
                 If (item.Key = dev.DeviceAddress) Then
-                    bFind = vbTrue
+                    bFind = True
                     item.Value = dev.NickName
                     hsDevice.Remove(item.Key)
                     hsDevice.Add(item.Key, item.Value)
                     Exit For
                 End If
             Next
-            If (bFind = vbFalse) Then
+            If (bFind = False) Then
                 ' A new device is added with a Byte key while loaded entries keep String keys.
                 ' Both write out the same text, and the output follows Hashtable order, not device
                 ' order.
@@ -742,22 +742,22 @@ findAddressSuc:
             hsDevice.Add(tmpStr(0), tmpStr(1))
         Next
         Dim bFind As Boolean
-        bFind = vbFalse
+        bFind = False
         For i = 0 To arrDevice.Count - 1
 
-            bFind = vbFalse
+            bFind = False
             dev = arrDevice.Item(i)
             For Each calibrationPair In hsDevice
                 Dim item As DictionaryEntry = calibrationPair
                 If (item.Key = dev.DeviceAddress) Then
-                    bFind = vbTrue
+                    bFind = True
                     item.Value = dev.ClibrationTEMP
                     hsDevice.Remove(item.Key)
                     hsDevice.Add(item.Key, item.Value)
                     Exit For
                 End If
             Next
-            If (bFind = vbFalse) Then
+            If (bFind = False) Then
                 hsDevice.Add(dev.DeviceAddress, dev.ClibrationTEMP)
             End If
         Next
@@ -827,7 +827,7 @@ findAddressSuc:
         If (isSearchOver) Then
             ' The flag is cleared first, so one finished search triggers the switch only once.
             isSearchOver = False
-            rabRead.Checked = vbTrue
+            rabRead.Checked = True
         End If
     End Sub
 
