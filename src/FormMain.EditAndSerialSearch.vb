@@ -186,12 +186,12 @@ Err_Trap:
             End If
 
             If (adapter.isPresent(dev.DeviceAddress)) Then
-                owd_18B20 = CType(adapter.getDeviceContainer(dev.DeviceAddress), com.dalsemi.onewire.container.OneWireContainer28)
+                owd_18B20 = adapter.getDeviceContainer(dev.DeviceAddress)
                 ' Both alarm limits are applied to the same state buffer and written back to the
                 ' sensor in one call, in °C as the sensor holds them.
                 state = owd_18B20.readDevice()
-                owd_18B20.setTemperatureAlarm(1, If(Unit_COrF, Val(txtUpper.Text), TempFtoC(Val(txtUpper.Text))), state)
-                owd_18B20.setTemperatureAlarm(0, If(Unit_COrF, Val(txtLower.Text), TempFtoC(Val(txtLower.Text))), state)
+                owd_18B20.setTemperatureAlarm(com.dalsemi.onewire.container.TemperatureContainer.ALARM_HIGH, If(Unit_COrF, Val(txtUpper.Text), TempFtoC(Val(txtUpper.Text))), state)
+                owd_18B20.setTemperatureAlarm(com.dalsemi.onewire.container.TemperatureContainer.ALARM_LOW, If(Unit_COrF, Val(txtLower.Text), TempFtoC(Val(txtLower.Text))), state)
                 owd_18B20.writeDevice(state)
 
                 dev.ClibrationTEMP = txtCalibration.Text
@@ -682,7 +682,7 @@ findAddressSuc:
         Dim hsDevice As Hashtable = New Hashtable
         Dim dev As CDvice
         Dim nickNamePare As DictionaryEntry
-        Dim tmpStr() As String = New String(3) {}
+        Dim tmpStr() As String
         Dim recv As String = My.Settings.nickNameList
         ' Entries are written with a trailing carriage return below; the settings file gives it
         ' back as a line feed, so both separate. The last element after the trailing separator is
@@ -734,7 +734,7 @@ findAddressSuc:
         Dim hsDevice As Hashtable = New Hashtable
         Dim dev As CDvice
         Dim calibrationPair As DictionaryEntry
-        Dim tmpStr() As String = New String(3) {}
+        Dim tmpStr() As String
         Dim recv As String = My.Settings.CalibrationList
         For m = 0 To recv.Split(vbCrLf.ToCharArray()).GetUpperBound(0) - 1
             Dim calibration As String = recv.Split(vbCrLf.ToCharArray())(m)
@@ -772,7 +772,7 @@ findAddressSuc:
     Private Function getNickName(ByVal inDev As CDvice) As String
         Dim hsDevice As Hashtable = New Hashtable
         Dim nickNamePare As DictionaryEntry
-        Dim tmpStr() As String = New String(3) {}
+        Dim tmpStr() As String
         Dim recv As String = My.Settings.nickNameList
         For m = 0 To recv.Split(vbCrLf.ToCharArray()).GetUpperBound(0) - 1
             Dim nickname As String = recv.Split(vbCrLf.ToCharArray())(m)
@@ -793,7 +793,7 @@ findAddressSuc:
     Private Function getCalibration(ByVal inDev As CDvice) As Double
         Dim hsDevice As Hashtable = New Hashtable
         Dim calibrationPair As DictionaryEntry
-        Dim tmpStr() As String = New String(3) {}
+        Dim tmpStr() As String
         Dim recv As String = My.Settings.CalibrationList
         For m = 0 To recv.Split(vbCrLf.ToCharArray()).GetUpperBound(0) - 1
             Dim calibration As String = recv.Split(vbCrLf.ToCharArray())(m)

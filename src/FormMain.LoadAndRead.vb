@@ -24,7 +24,6 @@ Partial Public Class FormMain
     End Function
 
     Private Sub eumeComPort()
-        Dim recentCom As String = My.Settings.recentCOM
         ' Takes the last port name that GetPortNames returns, if any, and saves it as the adapter
         ' port.
         Dim portNames() As String = System.IO.Ports.SerialPort.GetPortNames
@@ -71,7 +70,6 @@ Partial Public Class FormMain
             deviceNO = 0
             lastCurveNO = 0
 
-            Dim iNum As Integer = 0
             Dim setHigh As Double = 0
             Dim setLow As Double = 0
 
@@ -81,21 +79,14 @@ Partial Public Class FormMain
                 'Read devices attribute value
                 If TypeOf owd Is TemperatureContainer Then
                     tc = owd
-                    state = CType(tc, OneWireSensor).readDevice
+                    state = tc.readDevice
                     ' get the high and low alarm settings
-                    setHigh = tc.getTemperatureAlarm(1, state)
-                    setLow = tc.getTemperatureAlarm(0, state)
+                    setHigh = tc.getTemperatureAlarm(TemperatureContainer.ALARM_HIGH, state)
+                    setLow = tc.getTemperatureAlarm(TemperatureContainer.ALARM_LOW, state)
                     If My.Settings.UnitCOrF = False Then
                         setHigh = convertToFahrenheit(setHigh)
                         setLow = convertToFahrenheit(setLow)
                     End If
-
-                    Dim b As Boolean = False
-                    For Each aDvice As CDvice In arrDevice
-                        If aDvice.DeviceAddress = owd.getAddressAsString Then
-                            b = True
-                        End If
-                    Next
 
                     Dim cDevice As New CDvice
                     cDevice.DeviceNO = deviceNO
@@ -267,11 +258,11 @@ Partial Public Class FormMain
                     owd = owd_enum.nextElement
                     'Read devices attribute value
                     If TypeOf owd Is TemperatureContainer Then
-                        tc = CType(owd, com.dalsemi.onewire.container.TemperatureContainer)
-                        state = CType(tc, OneWireSensor).readDevice
+                        tc = owd
+                        state = tc.readDevice
                         ' get the high and low alarm settings
-                        setHigh = tc.getTemperatureAlarm(1, state)
-                        setLow = tc.getTemperatureAlarm(0, state)
+                        setHigh = tc.getTemperatureAlarm(TemperatureContainer.ALARM_HIGH, state)
+                        setLow = tc.getTemperatureAlarm(TemperatureContainer.ALARM_LOW, state)
 
                         If My.Settings.UnitCOrF = False Then
                             setHigh = convertToFahrenheit(setHigh)
@@ -297,8 +288,8 @@ Partial Public Class FormMain
                             setLow = 0
                             owd_18B20 = adapter.getDeviceContainer(cDevice.DeviceAddress)
                             state = owd_18B20.readDevice
-                            owd_18B20.setTemperatureAlarm(1, setHigh, state)
-                            owd_18B20.setTemperatureAlarm(0, setLow, state)
+                            owd_18B20.setTemperatureAlarm(TemperatureContainer.ALARM_HIGH, setHigh, state)
+                            owd_18B20.setTemperatureAlarm(TemperatureContainer.ALARM_LOW, setLow, state)
                             owd_18B20.writeDevice(state)
                             cDevice.UpperLimit = setHigh
                             cDevice.LowerLimit = setLow
@@ -403,7 +394,7 @@ Partial Public Class FormMain
 
         ' X is the shared tick counter ChartxA, so points from different sensors interleave on one
         ' axis.
-        AxTChartMain.Series(k.CurveNOTemp).AddXY(ChartxA, k.TEMP, FormatDateTime(Now, DateFormat.ShortDate).ToString + FormatDateTime(Now, DateFormat.LongTime).ToString, 5)
+        AxTChartMain.Series(k.CurveNOTemp).AddXY(ChartxA, k.TEMP, FormatDateTime(Now, DateFormat.ShortDate) + FormatDateTime(Now, DateFormat.LongTime), 5)
 
         For Each lvwItm As ListViewItem In lvwMain.Items
             ' Every row is reset first: red while it has no reading ("-"), white otherwise. The
@@ -490,9 +481,9 @@ Partial Public Class FormMain
                         ' The first read gives the state needed to start a conversion. The second
                         ' read, after doTemperatureConvert, is the one that holds the new
                         ' temperature.
-                        state = CType(tc, OneWireSensor).readDevice
+                        state = tc.readDevice
                         tc.doTemperatureConvert(state)
-                        state = CType(tc, OneWireSensor).readDevice
+                        state = tc.readDevice
                         k.TEMP = tc.getTemperature(state)
 
                         Dim tempAlarm As Boolean
@@ -512,8 +503,7 @@ Partial Public Class FormMain
                         If rabAlarming.Checked Then
                             If tempAlarm = False And lvwMain.Items.Count > 0 Then
                                 For iFor = 0 To lvwMain.Items.Count - 1
-                                    Dim lviOK As New ListViewItem
-                                    lviOK = lvwMain.Items(iFor)
+                                    Dim lviOK As ListViewItem = lvwMain.Items(iFor)
                                     If lviOK.SubItems(1).Text = k.DeviceAddress.Substring(2, 12) Then
                                         lvwMain.Items.Remove(lviOK)
                                         Exit For

@@ -492,7 +492,7 @@ abc:
             Dim lvwMainItem As New ListViewItem(dev.DeviceNO)
             ' Only the 12 characters from index 2 of the address are shown; shorter addresses
             ' throw.
-            lvwMainItem.SubItems.Add(dev.DeviceAddress.ToString.Substring(2, 12))
+            lvwMainItem.SubItems.Add(dev.DeviceAddress.Substring(2, 12))
             lvwMainItem.SubItems.Add(Format(dev.TEMP, "00.00"))
             lvwMainItem.SubItems.Add(Format(dev.MaxTEMP, "00.00"))
             lvwMainItem.SubItems.Add(Format(dev.MinTEMP, "00.00"))
@@ -504,7 +504,7 @@ abc:
                 lvwMainItem.SubItems.Add("")
 
             Else
-                lvwMainItem.SubItems.Add(dev.NickName.ToString)
+                lvwMainItem.SubItems.Add(dev.NickName)
             End If
             ' Devices with AliveTiem below -1 are shown red, with every value column after the
             ' address replaced by "-".
@@ -530,7 +530,7 @@ abc:
         ' Unlike updateLvwMainInfo, this keeps the full address. The nickname is subitem 9, as
         ' selection and mail read it.
         Dim lvwA As New ListViewItem(newDev.DeviceNO.ToString)
-        lvwA.SubItems.Add(newDev.DeviceAddress.ToString)
+        lvwA.SubItems.Add(newDev.DeviceAddress)
         lvwA.SubItems.Add(newDev.TEMP.ToString)
         lvwA.SubItems.Add(newDev.MaxTEMP.ToString)
         lvwA.SubItems.Add(newDev.MinTEMP.ToString)

@@ -61,12 +61,6 @@ Partial Public Class FormMain
                             setHigh = convertToFahrenheit(setHigh)
                             setLow = convertToFahrenheit(setLow)
                         End If
-                        Dim result As Boolean = False
-                        For Each aDvice As CDvice In arrDevice
-                            If aDvice.DeviceAddress = owd.getAddressAsString() Then
-                                result = True
-                            End If
-                        Next
                         Dim cDevice As CDvice = New CDvice()
                         ' DeviceNO is a Byte, so only 0–255 fit. A 257th temperature sensor would
                         ' raise an OverflowException here.

@@ -13,7 +13,7 @@ Public Class FormSelectPort
 
         For PortNames = 0 To PortNames - 1
             Try
-                PortName = System.IO.Ports.SerialPort.GetPortNames(PortNames).ToString()
+                PortName = System.IO.Ports.SerialPort.GetPortNames(PortNames)
                 cboPort.Items.Add(PortName)
             Catch ex As System.Exception
 
