@@ -704,8 +704,7 @@ findAddressSuc:
                 ' throws if MoveNext is called after the table changes, so the loop must never go
                 ' on once the entry is replaced.
                 Dim item As DictionaryEntry = nickNamePare
-                ' Stored keys are strings and DeviceAddress is a Byte, so this compares them with
-                ' late binding, and "5" matches address 5.
+                ' The key is an Object, so it is compared with the address string by late binding.
                 If (item.Key = dev.DeviceAddress) Then
                     bFind = True
                     item.Value = dev.NickName
@@ -715,9 +714,7 @@ findAddressSuc:
                 End If
             Next
             If (bFind = False) Then
-                ' A new device is added with a Byte key while loaded entries keep String keys.
-                ' Both write out the same text, and the output follows Hashtable order, not device
-                ' order.
+                ' The output follows Hashtable order, not device order.
                 hsDevice.Add(dev.DeviceAddress, dev.NickName)
             End If
         Next
